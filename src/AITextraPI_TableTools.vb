@@ -90,6 +90,8 @@ Public Class aitextrap_table_toolsi
         Try
 
             Dim tw As Long
+            Dim rh As Long
+            Dim twipsPerUnit As Long
             Dim twString As String
             Dim um As String
 
@@ -119,7 +121,7 @@ Public Class aitextrap_table_toolsi
             General.HelpForm = New frmHelp
 
             ' Create the Log File
-            If Not (General.SetLogFile("aitextrapi_table_tools.log")) Then
+            If Not (General.SetLogFile("aitextrapi_table_tools.log", e)) Then
                 MsgBox("Could not create log file.", MsgBoxStyle.Exclamation, "Plugin Error")
                 Exit Sub
             End If
@@ -167,18 +169,20 @@ Public Class aitextrap_table_toolsi
 
                 ' Twips: 567 per cm (1440 / 2.54, rounded) and 1440 per inch. 15 cm gives 8505, 6
                 ' inches gives 8640. The text is converted to Double, and CLng rounds to the
-                ' nearest whole twip.
+                ' nearest whole twip. Only a ticked box's text is converted: validation has made
+                ' it a number.
                 If frmTableWidth.rdoCm.Checked Then
                     um = "cm"
-                    ' Empty or non-numeric text throws here. The Catch reports it, and nothing is
-                    ' saved.
-                    tw = CLng(frmTableWidth.txtTableWidth.Text * 567)
+                    twipsPerUnit = 567
                 Else
-                    tw = CLng(frmTableWidth.txtTableWidth.Text * 1440)
+                    twipsPerUnit = 1440
                     um = "inches"
                 End If
+                If frmTableWidth.chkAdjustWidth.Checked Then tw = CLng(frmTableWidth.txtTableWidth.Text * twipsPerUnit)
+                If frmTableWidth.chkAdjustRowHeight.Checked Then rh = CLng(frmTableWidth.txtRowHeight.Text * twipsPerUnit)
 
-                Logs.WriteLogDebug(1, "Setting all tables in topic to width: " & frmTableWidth.txtTableWidth.Text & um & " -> " & tw & " TWIPs")
+                If frmTableWidth.chkAdjustWidth.Checked Then Logs.WriteLogDebug(1, "Setting all tables in topic to width: " & frmTableWidth.txtTableWidth.Text & um & " -> " & tw & " TWIPs")
+                If frmTableWidth.chkAdjustRowHeight.Checked Then Logs.WriteLogDebug(1, "Setting all rows in topic to height: " & frmTableWidth.txtRowHeight.Text & um & " -> " & rh & " TWIPs")
 
                 'Update each selected topic
                 For Each item As ObjectBrief In allTOCs
@@ -187,7 +191,7 @@ Public Class aitextrap_table_toolsi
                     ' twString is filled ByRef for each topic, so it is reset to keep XML from
                     ' leaking between topics.
                     twString = ""
-                    GoSetTableWidth(objectCommonService, topicService, myTopic, tw, twString)
+                    GoSetTableWidth(objectCommonService, topicService, myTopic, frmTableWidth.chkAdjustWidth.Checked, tw, frmTableWidth.chkAdjustRowHeight.Checked, rh, twString)
                     ' Runs after each topic, so any session renewal happens between saves and not
                     ' during one.
                     AitAuth.ReAuthenitcateIfNessary(response)
@@ -215,25 +219,29 @@ Public Class aitextrap_table_toolsi
     End Sub
 
     ''' <summary>
-    ''' TableWidth is in twips. UpdatedTopicXML is an output that receives the changed topic XML.
+    ''' TableWidth and RowHeight are in twips, each applied only when its Adjust flag is set.
+    ''' UpdatedTopicXML is an output that receives the changed topic XML.
     ''' </summary>
     Public Sub GoSetTableWidth(ByVal objectService As AuthorIT.API.Services.ObjectCommon,
                                     ByVal topicService As AuthorIT.API.Services.Topic,
                                     ByRef ThisTopic As ObjectBrief,
+                                    ByVal AdjustTableWidth As Boolean,
                                     ByRef TableWidth As Long,
+                                    ByVal AdjustRowHeight As Boolean,
+                                    ByRef RowHeight As Long,
                                     ByRef UpdatedTopicXML As String)
 
-        ' Load the Topic XML and stored it in a string, modify it to give the table a known width,
-        ' Save the changed XML as a new topic version.
+        ' Load the Topic XML and stored it in a string, modify it to give the table a known width
+        ' and/or row height, Save the changed XML as a new topic version.
 
         Dim CurrentTopicXML As String = topicService.GetTopicTextXml(ThisTopic.ObjectId)
         Dim TableXML As String = ""
-        Dim RowsChanged As Long
-        ' Tables.SetTableWidth writes the new XML and a change count. RowsChanged starts at 0.
-        Tables.SetTableWidth(CurrentTopicXML, UpdatedTopicXML, TableWidth, RowsChanged)
+        Dim TopicUpdated As Boolean
+        ' Tables.SetTableWidthAndRowHeight writes the new XML and whether it differs from the old.
+        Tables.SetTableWidthAndRowHeight(CurrentTopicXML, UpdatedTopicXML, AdjustTableWidth, TableWidth, AdjustRowHeight, RowHeight, TopicUpdated)
         Logs.WriteLogDebug(3, TableXML)
         ' Topics with nothing changed are not saved, so they keep their current version.
-        If RowsChanged > 0 Then
+        If TopicUpdated Then
             topicService.SaveTopicTextFromXml(ThisTopic.ObjectId, UpdatedTopicXML)
             Logs.WriteLogDebug(1, "    Topic saved.")
         Else
