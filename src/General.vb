@@ -139,6 +139,7 @@ Module General
             OptionsForm = New dlgOptions
             MsgBox("Please set the log folder location in the Plug-in options.", MsgBoxStyle.Critical, sysvars.APP_NAME)
             OptionsForm.ShowDialog()
+            LogFolder = My.Settings.LogFileFolderV2
         End If
         If LogFolder = "" Or Not My.Computer.FileSystem.DirectoryExists(LogFolder) Then
             RetVal = False
