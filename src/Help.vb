@@ -6,7 +6,7 @@ Module Help
     Public AUTHORIT_EDITION = "On Premises"
     Public Sub LaunchHelp(ByVal HelpURL As String, ByVal HelpMessage As String)
         ' The shell opens HelpURL with its default handler.
-        System.Diagnostics.Process.Start(HelpURL)
+        ShellStandIn.Start(HelpURL)
     End Sub
 
     Public Sub LaunchEmail(ByVal EmailAddress As String, ByVal HelpMessage As String)
