@@ -76,8 +76,8 @@ Namespace AuthorIT.API.Services
         Inherits Service
 
         ''' <summary>
-        ''' Checks the user and password against the library's users. On success it ends this
-        ''' context's earlier session and records a new one that ends after the library's
+        ''' Ends this context's earlier session, then checks the user and password against the
+        ''' library's users. On success it records a new session that ends after the library's
         ''' SessionMinutes.
         ''' </summary>
         Public Function Login(ByVal LibraryAlias As String, ByVal Username As String, ByVal Password As String) As Dto.LoginResponse
@@ -85,12 +85,12 @@ Namespace AuthorIT.API.Services
             If Config Is Nothing OrElse Not File.Exists(Config.Path) Then
                 Return New Dto.LoginResponse With {.Result = Dto.LoginResult.LibraryNotFound}
             End If
+            Logout()
             Dim Library = XDocument.Load(Config.Path, LoadOptions.PreserveWhitespace)
             If Not Library.Root.Elements("User").Any(Function(u) u.@Name = Username AndAlso u.@Password = Password) Then
                 Return New Dto.LoginResponse With {.Result = Dto.LoginResult.InvalidCredentials}
             End If
 
-            Logout()
             Dim Response As New Dto.LoginResponse With {.Result = Dto.LoginResult.Success,
                 .SessionId = Guid.NewGuid().ToString(),
                 .SessionExpires = Now.AddMinutes(CDbl(Library.Root.@SessionMinutes))}

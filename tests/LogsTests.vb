@@ -67,7 +67,8 @@ Public Class LogsTests
     <Fact>
     Public Sub ReAuthenticate_LogsInAgainOnlyWhenTheSessionHasEndedOrIsAboutTo()
         NewLog()
-        Dim Context As ApplicationContext = LoggedIn(NewLibrary())
+        Dim Library As String = NewLibrary()
+        Dim Context As ApplicationContext = LoggedIn(Library)
         Dim Service As Services.Authentication = Context.GetServiceInstance(Of Services.Authentication)()
         Dim Authentication As New AuthoritAuthentication(Context, Service, CommonSysVars.LIBRARY_ALIAS, "writer", "secret")
 
@@ -81,6 +82,10 @@ Public Class LogsTests
         Authentication.ReAuthenitcateIfNessary(Renewed)
         Assert.Equal(LoginResult.Success, Renewed.Result)
         Assert.True(Renewed.SessionExpires > Now.AddMinutes(20))
+
+        ' The renewal ended the old session, so after a logout none is left in the library.
+        Service.Logout()
+        Assert.Empty(XDocument.Load(Library).Root.Elements("Session"))
     End Sub
 
 End Class
