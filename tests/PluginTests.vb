@@ -40,6 +40,29 @@ Public Class PluginTests
     End Sub
 
     <Fact>
+    Public Sub FirstStart_OnAFreshSettingsFile_KeepsTheDefaultsInTheDialogs()
+        ' Only the settings provider knows its file's place, so the file that a save writes is looked up.
+        Settings.Save()
+        For Each UserConfig As String In Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories).Where(Function(f) f.Contains("aitextraspitabletools.Tests_"))
+            File.Delete(UserConfig)
+        Next
+        Settings.Reload()
+
+        Dim Plugin As New aitextrap_table_toolsi(New AitApplicationProxy)
+
+        Dim Dialog As New frmSetTableWidth
+        Dialog.Show()
+        Assert.True(Dialog.rdoCm.Checked)
+        Assert.Equal("17", Dialog.txtTableWidth.Text)
+        Assert.Equal("0", Dialog.txtRowHeight.Text)
+        Dialog.Close()
+        Dim Options As New dlgOptions
+        Options.Show()
+        Assert.Equal("1", Options.cboDebugLevel.Text)
+        Options.Close()
+    End Sub
+
+    <Fact>
     Public Sub Click_WithAWrongPassword_IsReportedAndNothingElseRuns()
         Dim Library As String = NewLibrary()
         Dim LogFolder As String = LogFolderSetting(False)
