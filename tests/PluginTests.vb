@@ -23,9 +23,13 @@ Public Class PluginTests
     End Function
 
     <Fact>
-    Public Sub Load_RegistersTheMenuItemForTopicsAndUpgradesSettingsOnce()
-        Settings.UpgradeSettings = True
+    Public Sub Load_OnAFreshSettingsFile_RegistersTheMenuItemUpgradesOnceAndKeepsTheDefaults()
+        ' Only the settings provider knows its file's place, so the file that a save writes is looked up.
         Settings.Save()
+        For Each UserConfig As String In Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories).Where(Function(f) f.Contains("aitextraspitabletools.Tests_"))
+            File.Delete(UserConfig)
+        Next
+        Settings.Reload()
         Dim Proxy As New AitApplicationProxy
 
         Dim Plugin As New aitextrap_table_toolsi(Proxy)
@@ -37,19 +41,7 @@ Public Class PluginTests
         Assert.True(Item.SelectedObjectsSameType)
         Assert.NotNull(Item.OnClick)
         Assert.False(Settings.UpgradeSettings)
-    End Sub
-
-    <Fact>
-    Public Sub FirstStart_OnAFreshSettingsFile_KeepsTheDefaultsInTheDialogs()
-        ' Only the settings provider knows its file's place, so the file that a save writes is looked up.
-        Settings.Save()
-        For Each UserConfig As String In Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories).Where(Function(f) f.Contains("aitextraspitabletools.Tests_"))
-            File.Delete(UserConfig)
-        Next
-        Settings.Reload()
-
-        Dim Plugin As New aitextrap_table_toolsi(New AitApplicationProxy)
-
+        ' The upgrade saved the settings; the dialogs still show their defaults.
         Dim Dialog As New frmSetTableWidth
         Dialog.Show()
         Assert.True(Dialog.rdoCm.Checked)
