@@ -9,7 +9,7 @@ Module Program
 
     Sub Main(ByVal Args As String())
         If Args.Length < 4 Then
-            Console.WriteLine("Usage: example.exe LibraryFile User Password TopicID [TopicID ...]")
+            Console.WriteLine("Usage: Authorit.exe LibraryFile User Password TopicID [TopicID ...]")
             Return
         End If
 
