@@ -211,9 +211,11 @@ Public Class aitextrap_table_toolsi
 
         Catch ex As Exception
             MsgBox("Plugin error: " & ex.Message, MsgBoxStyle.Exclamation, sysvars.APP_NAME)
+            If General.ProgressForm IsNot Nothing Then General.ProgressForm.btnClose.Enabled = True
         Finally
             'Tidy up
             authorITAuthenticationService.Logout()
+            frmTableWidth.Dispose()
         End Try
 
     End Sub
