@@ -11,7 +11,7 @@ Public Class frmHelp
     ''' <remarks></remarks>
     Private Sub btnCopyURL_Click(sender As Object, e As EventArgs) Handles btnCopyURL.Click
         ' Get the text from the textbox and copy it to the Clipboard
-        txtHelpURL.Select()
+        txtHelpURL.SelectAll()
         ' Copy takes only the selected text in the box.
         txtHelpURL.Copy()
     End Sub
