@@ -10,7 +10,7 @@ Public Class frmSetTableWidth
         If ValidateForm() = True Then
 
             ' Any answer but Yes leaves the dialog open and saves nothing.
-            If MsgBox("Update all tables in all selected topics?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, APP_NAME) <> MsgBoxResult.Yes Then
+            If MsgBox("Update all tables in all selected topics?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, APP_NAME) <> MsgBoxResult.Yes Then
                 Me.DialogResult = DialogResult.None
                 Exit Sub
             End If
