@@ -45,7 +45,7 @@ Public NotInheritable Class frmAbout
     End Sub
 
     Private Sub linkWebsite_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkWebsite.LinkClicked
-        Help.LaunchHelp(HELP_URL & "aitextrapi-variables", "Visit our website:")
+        Help.LaunchHelp(WEBSITE, "Visit our website:")
     End Sub
 
     Private Sub linkEmail_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkEmail.LinkClicked

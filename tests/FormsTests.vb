@@ -70,7 +70,7 @@ Public Class FormsTests
         Assert.Equal("Version 3.6.0.0 (" & CommonSysVars.BASE_VERSION & ")", About.LabelPluginVersion.Text)
         Assert.Equal("Built for Author-it On Premises " & CommonSysVars.AIT_ITIL_VERSION & " (" & CommonSysVars.AIT_VERSION & ")", About.LabelAuthoritVersion.Text)
         Assert.Equal(CommonSysVars.COPYRIGHT, About.LabelCopyright.Text)
-        Assert.Equal(CommonSysVars.HELP_URL & "aitextrapi-variables", OpenedAddress(Sub() ClickLink(About.linkWebsite)))
+        Assert.Equal(CommonSysVars.WEBSITE, OpenedAddress(Sub() ClickLink(About.linkWebsite)))
         Assert.Equal(CommonSysVars.EMAIL, OpenedAddress(Sub() ClickLink(About.linkEmail)))
         About.OKButton.PerformClick()
         Assert.False(About.Visible)
