@@ -83,7 +83,7 @@ Public Module Logs
             strLogText &= vbNewLine
         End If
         Dim newLogText = strLogText & Now & ": " & strAppendText
-        ProgressForm.txtLog.AppendText(FullLogFileName(strLogFileName) & vbNewLine)
+        ProgressForm.txtLog.AppendText(Now & ": " & strAppendText & vbNewLine)
         Return newLogText
     End Function
     Public Sub WriteLogNoScrenNoTime(ByVal strText As String)
