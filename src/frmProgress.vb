@@ -39,5 +39,6 @@ Public Class frmProgress
 
         ' Launch the dialog
         frmOptionsDialog.ShowDialog()
+        frmOptionsDialog.Dispose()
     End Sub
 End Class
