@@ -163,7 +163,7 @@ Public Class aitextrap_table_toolsi
             Dim myTopic As New ObjectBrief
 
             ' Briefs come from the selection. The menu rules make every one of them a Topic.
-            Dim allTOCs As IList(Of ObjectBrief) = objectCommonService.GetObjectBriefs(e.SelectedObjectIDs)
+            Dim selectedTopics As IList(Of ObjectBrief) = objectCommonService.GetObjectBriefs(e.SelectedObjectIDs)
 
             If frmTableWidth.ShowDialog() = DialogResult.OK Then
 
@@ -185,7 +185,7 @@ Public Class aitextrap_table_toolsi
                 If frmTableWidth.chkAdjustRowHeight.Checked Then Logs.WriteLogDebug(1, "Setting all rows in topic to height: " & frmTableWidth.txtRowHeight.Text & um & " -> " & rh & " TWIPs")
 
                 'Update each selected topic
-                For Each item As ObjectBrief In allTOCs
+                For Each item As ObjectBrief In selectedTopics
                     myTopic = objectCommonService.GetObjectBrief(item.ObjectId)
                     Logs.WriteLogDebug(1, "Topic Object ID: " & myTopic.ObjectId)
                     ' twString is filled ByRef for each topic, so it is reset to keep XML from
@@ -194,7 +194,7 @@ Public Class aitextrap_table_toolsi
                     GoSetTableWidth(objectCommonService, topicService, myTopic, frmTableWidth.chkAdjustWidth.Checked, tw, frmTableWidth.chkAdjustRowHeight.Checked, rh, twString)
                     ' Runs after each topic, so any session renewal happens between saves and not
                     ' during one.
-                    AitAuth.ReAuthenitcateIfNessary(response)
+                    AitAuth.ReAuthenticateIfNecessary(response)
                 Next
                 Logs.WriteLogDebug(1, "Finished.")
             Else

@@ -28,7 +28,7 @@ Public Class AuthoritAuthentication
     ''' Logs in again when the session of Response has ended or is about to, and hands the new
     ''' response back in Response.
     ''' </summary>
-    Public Sub ReAuthenitcateIfNessary(ByRef Response As LoginResponse)
+    Public Sub ReAuthenticateIfNecessary(ByRef Response As LoginResponse)
         If Response.SessionExpires <= Now.AddMinutes(RenewMinutesBeforeEnd) Then
             Logs.WriteLogDebug(2, "Session ends at " & Response.SessionExpires & ". Logging in again.")
             Response = m_AuthenticationService.Login(m_LibraryAlias, m_Username, m_Password)

@@ -326,7 +326,7 @@ Module General
     ''' <param name="Delimiter"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function TrimCVSString(ByVal StringToSplit As String, ByVal Delimiter As String) As String
+    Public Function TrimCSVString(ByVal StringToSplit As String, ByVal Delimiter As String) As String
         Dim NewDelimiter As String = ","
         Dim NewString As String
 

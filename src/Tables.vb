@@ -6,10 +6,10 @@ Imports System.Xml
 Module Tables
     ''' <summary>
     ''' Sets each row's last cell to whatever width is left so the row adds up to SetToWidth. It can
-    ''' also force every row to SetRoRowHeight. Any error or abort returns the input text unchanged
+    ''' also force every row to SetToRowHeight. Any error or abort returns the input text unchanged
     ''' with TopicUpdated False.
     ''' </summary>
-    Sub SetTableWidthAndRowHeight(ByVal strInputTopicText As String, ByRef strOutputTopicText As String, ByRef AdjustTableWidth As Boolean, ByRef SetToWidth As Long, ByRef AdjustRowHeight As Boolean, ByRef SetRoRowHeight As Long, ByRef TopicUpdated As Boolean)
+    Sub SetTableWidthAndRowHeight(ByVal strInputTopicText As String, ByRef strOutputTopicText As String, ByRef AdjustTableWidth As Boolean, ByRef SetToWidth As Long, ByRef AdjustRowHeight As Boolean, ByRef SetToRowHeight As Long, ByRef TopicUpdated As Boolean)
         Dim out As XmlDocument
         Dim nsmgr As XmlNamespaceManager
         Dim node_tr As XmlNode
@@ -137,8 +137,8 @@ Module Tables
                 For Each node_tr In nodes_tr
                     Logs.WriteLogDebug(3, "Setting height of row")
                     ' Every tr needs a rowheight attribute.
-                    If CDbl(node_tr.Attributes.GetNamedItem("rowheight").Value) <> SetRoRowHeight Then
-                        node_tr.Attributes.GetNamedItem("rowheight").Value = CStr(SetRoRowHeight)
+                    If CDbl(node_tr.Attributes.GetNamedItem("rowheight").Value) <> SetToRowHeight Then
+                        node_tr.Attributes.GetNamedItem("rowheight").Value = CStr(SetToRowHeight)
                         numRowsUpdated += 1
                     End If
                 Next

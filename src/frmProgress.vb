@@ -23,7 +23,7 @@ Public Class frmProgress
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Button_OpenLofFile(sender As Object, e As EventArgs) Handles btnOpenLogFile.Click
+    Private Sub Button_OpenLogFile(sender As Object, e As EventArgs) Handles btnOpenLogFile.Click
         Help.LaunchHelp(FullLogFileName(strLogFileName), "The log file is in the following location:")
     End Sub
 

@@ -74,12 +74,12 @@ Public Class LogsTests
 
         Dim Lasting As New LoginResponse With {.Result = LoginResult.Success, .SessionExpires = Now.AddMinutes(20)}
         Dim Kept As LoginResponse = Lasting
-        Authentication.ReAuthenitcateIfNessary(Kept)
+        Authentication.ReAuthenticateIfNecessary(Kept)
         Assert.Same(Lasting, Kept)
 
         Dim Ending As New LoginResponse With {.Result = LoginResult.Success, .SessionExpires = Now.AddMinutes(2)}
         Dim Renewed As LoginResponse = Ending
-        Authentication.ReAuthenitcateIfNessary(Renewed)
+        Authentication.ReAuthenticateIfNecessary(Renewed)
         Assert.Equal(LoginResult.Success, Renewed.Result)
         Assert.True(Renewed.SessionExpires > Now.AddMinutes(20))
 
