@@ -24,11 +24,8 @@ Module ProcessFiles
         SetNameSpace(nsmgr)
     End Sub
     Public Sub SaveXMLFile(ByVal oDoc As XmlDocument, ByVal strOutputFile As String)
-        Dim strOutput As String
-
-        strOutput = strOutputFile
         WriteLog("Outputting XML file...")
-        oDoc.Save(strOutput)
+        oDoc.Save(strOutputFile)
 
         WriteLog("Output complete.")
     End Sub

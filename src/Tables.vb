@@ -52,7 +52,7 @@ Module Tables
                 nodes_tr = out.SelectNodes(find_string, nsmgr)
 
                 totalRows = nodes_tr.Count
-                Logs.WriteLogDebug(2, "Processing " & CStr(totalRows) & " rows in topic.")
+                Logs.WriteLogDebug(2, "Processing " & totalRows & " rows in topic.")
 
                 numRowsUpdated = 0
                 rowspanCount = 0
@@ -72,9 +72,9 @@ Module Tables
                         cellCTR += 1
                         If cellCTR = node_numCells Then
 
-                            Logs.WriteLogDebug(3, "Row Span This Row: " & CStr(rowspanThisRow))
-                            Logs.WriteLogDebug(3, "Row Span Count: " & CStr(rowspanCount))
-                            Logs.WriteLogDebug(3, "Row Span Width: " & CStr(rowspanCellWidth))
+                            Logs.WriteLogDebug(3, "Row Span This Row: " & rowspanThisRow)
+                            Logs.WriteLogDebug(3, "Row Span Count: " & rowspanCount)
+                            Logs.WriteLogDebug(3, "Row Span Width: " & rowspanCellWidth)
 
                             ' used to adjust to last td cell width to make table fill to edge of page
                             If rowspanCount > 0 Then
@@ -132,7 +132,7 @@ Module Tables
 
                 nodes_tr = out.SelectNodes(find_string, nsmgr)
                 totalRows = nodes_tr.Count
-                Logs.WriteLogDebug(2, "Processing " & CStr(totalRows) & " rows in topic.")
+                Logs.WriteLogDebug(2, "Processing " & totalRows & " rows in topic.")
 
                 For Each node_tr In nodes_tr
                     Logs.WriteLogDebug(3, "Setting height of row")
@@ -148,7 +148,7 @@ Module Tables
             ' This compares the full serialized text, so any change in how the XML is written
             ' counts as an update.
             TopicUpdated = (strInputTopicText <> strOutputTopicText)
-            Logs.WriteLogDebug(2, "Number of rows updated: " & CStr(numRowsUpdated))
+            Logs.WriteLogDebug(2, "Number of rows updated: " & numRowsUpdated)
             Logs.WriteLogDebug(3, "Output XML: " & strOutputTopicText)
 
             nodes_tr = Nothing
