@@ -86,7 +86,7 @@ Public Module Logs
         ProgressForm.txtLog.AppendText(Now & ": " & strAppendText & vbNewLine)
         Return newLogText
     End Function
-    Public Sub WriteLogNoScrenNoTime(ByVal strText As String)
+    Public Sub WriteLogNoScreenNoTime(ByVal strText As String)
         My.Computer.FileSystem.WriteAllText(FullLogFileName(strLogFileName), strText & vbNewLine, True)
         IncrementCounters(strText)
     End Sub
