@@ -178,11 +178,14 @@ Public Class aitextrap_table_toolsi
                     twipsPerUnit = 1440
                     um = "inches"
                 End If
-                If frmTableWidth.chkAdjustWidth.Checked Then tw = CLng(frmTableWidth.txtTableWidth.Text * twipsPerUnit)
-                If frmTableWidth.chkAdjustRowHeight.Checked Then rh = CLng(frmTableWidth.txtRowHeight.Text * twipsPerUnit)
-
-                If frmTableWidth.chkAdjustWidth.Checked Then Logs.WriteLogDebug(1, "Setting all tables in topic to width: " & frmTableWidth.txtTableWidth.Text & um & " -> " & tw & " TWIPs")
-                If frmTableWidth.chkAdjustRowHeight.Checked Then Logs.WriteLogDebug(1, "Setting all rows in topic to height: " & frmTableWidth.txtRowHeight.Text & um & " -> " & rh & " TWIPs")
+                If frmTableWidth.chkAdjustWidth.Checked Then
+                    tw = CLng(frmTableWidth.txtTableWidth.Text * twipsPerUnit)
+                    Logs.WriteLogDebug(1, "Setting all tables in topic to width: " & frmTableWidth.txtTableWidth.Text & um & " -> " & tw & " TWIPs")
+                End If
+                If frmTableWidth.chkAdjustRowHeight.Checked Then
+                    rh = CLng(frmTableWidth.txtRowHeight.Text * twipsPerUnit)
+                    Logs.WriteLogDebug(1, "Setting all rows in topic to height: " & frmTableWidth.txtRowHeight.Text & um & " -> " & rh & " TWIPs")
+                End If
 
                 'Update each selected topic
                 For Each item As ObjectBrief In selectedTopics
